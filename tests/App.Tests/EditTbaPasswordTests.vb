@@ -19,7 +19,7 @@ Public Class EditTbaPasswordTests
         Return Regex.Match(tag, "\b" & name & "=""([^""]*)""").Groups(1).Value
     End Function
 
-    ' Posts the form back with what a browser sends (enabled inputs, checked boxes and radios), the event target and the changes (Nothing clears a box).
+    ' Posts the form back with what a browser sends (enabled inputs, checked boxes and radios), the event target and the changes.
     Private Function PostBack(page As String, permissionId As String, target As String, ParamArray changes As String()) As String
         Dim form As New Dictionary(Of String, String)
         For Each input As Match In Regex.Matches(page, "<input [^>]*>")
@@ -29,7 +29,7 @@ Public Class EditTbaPasswordTests
         Next
         form("__EVENTTARGET") = target
         For i = 0 To changes.Length - 1 Step 2
-            If changes(i + 1) Is Nothing Then form.Remove(changes(i)) Else form(changes(i)) = changes(i + 1)
+            form(changes(i)) = changes(i + 1)
         Next
         Dim response = Client.PostAsync(Url(permissionId), New FormUrlEncodedContent(form)).Result
         Assert.Equal(HttpStatusCode.OK, response.StatusCode)
