@@ -357,10 +357,10 @@ Namespace ASP
             TBA_Expires_At_Time = picker
             picker.ApplyStyleSheetSkin(Me)
             picker.ID = "TBA_Expires_At_Time"
-            DirectCast(picker, Telerik.Web.UI.RadDatePicker).Width = New Unit(100.0, UnitType.Pixel)
-            DirectCast(picker, Telerik.Web.UI.RadDateTimePicker).Skin = "Metro"
+            picker.Width = New Unit(100.0, UnitType.Pixel)
+            picker.Skin = "Metro"
             DirectCast(picker, IAttributeAccessor).SetAttribute("Style", "vertical-align: middle;")
-            DirectCast(picker, Telerik.Web.UI.RadDatePicker).DateInput.ID = "TimeEndPeriod"
+            picker.DateInput.ID = "TimeEndPeriod"
             Return picker
         End Function
 
